@@ -27,6 +27,7 @@ Partial Class fakeform
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(104, 0)
         Me.Name = "fakeform"
+        Me.ShowInTaskbar = False
         Me.Text = "fakeform"
 
     End Sub

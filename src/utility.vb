@@ -120,7 +120,8 @@ Module utility
 
     Public Sub closeApp()
         ' Cleared first, so AppText drops any text that arrives while settings are saved and the
-        ' app exits.
+        ' app exits; Application.Exit raises Closing again, which then returns here at once.
+        If Not AppRunning Then Exit Sub
         AppRunning = False
         save_settings()
         Application.Exit()
