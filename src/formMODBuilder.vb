@@ -238,6 +238,10 @@ Public Class formMODBuilder
         AboutBox1.Show()
     End Sub
 
+    Private Sub PreferencesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreferencesToolStripMenuItem.Click
+        Preferences.ShowDialog()
+    End Sub
+
     Private Sub BeginTutoralToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         start_tutorial()
     End Sub
