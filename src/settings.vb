@@ -179,7 +179,7 @@ Module settings
       g_sw.WriteLine("mb_selected_files," & frmMODBuilder.iwd_list.CheckedItems(cntr))
     Next
 
-    g_sw.WriteLine("cc_selected_mod," & frmMODBuilder.mod_dir_list.Text)
+    g_sw.WriteLine("cc_selected_mod," & frmMODBuilder.CC_mod_dir_list.Text)
     If frmMODBuilder.run_game_mp_radial.Checked Then
       g_sw.WriteLine("rg_selected_exe,mp")
     Else
