@@ -1,9 +1,9 @@
 Public Class AboutBox1
 
     Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The same version text that the main window's Label1 shows.
-        Me.Text = "About " & Application.ProductName
-        Me.LabelProductName.Text = Application.ProductName
+        ' The main window's title and the version text that its Label1 shows.
+        Me.Text = "About " & init.frmMODBuilder.Text
+        Me.LabelProductName.Text = init.frmMODBuilder.Text
         Me.LabelVersion.Text = init.g_version
     End Sub
 
