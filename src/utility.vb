@@ -153,7 +153,8 @@ Module utility
         files = dir.GetFiles
         Dim file As FileInfo
         For Each file In files
-            list.Add(file.FullName)
+            ' Windows separators, which the callers parse, on every platform.
+            list.Add(file.FullName.Replace(IO.Path.DirectorySeparatorChar, "\"))
         Next
         If directories.Length > 0 Then
             Dim di As DirectoryInfo

@@ -70,9 +70,9 @@ Public Module Harness
         GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
     End Sub
 
-    ''' <summary>Picks the item in the list, going through another first so that it is a change.</summary>
+    ''' <summary>Picks the item in the list, going through another (or none) first so that it is a change.</summary>
     Public Sub Choose(ByVal list As ComboBox, ByVal item As String)
-        list.SelectedItem = list.Items.Cast(Of String)().First(Function(i) i <> item)
+        list.SelectedItem = list.Items.Cast(Of String)().FirstOrDefault(Function(i) i <> item)
         list.SelectedItem = item
     End Sub
 
@@ -115,20 +115,23 @@ Public Module Harness
         ready.WaitOne()
     End Sub
 
-    Private answering As Boolean
+    ''' <summary>The dialogs being answered; a dialog that one of them opens is answered too.</summary>
+    Private ReadOnly answering As New List(Of Form)
     Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)
-        If answering Then Return
-        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not answering.Contains(f))
         If dialog Is Nothing Then Return
-        answering = True
+        answering.Add(dialog)
         Shown.Add(dialog.Text)
-        If Dialogs.Count > 0 Then
-            Dialogs.Dequeue()(dialog)
-        Else
-            unexpected = dialog.Text
-            dialog.Close()
-        End If
-        answering = False
+        ' Answered outside the tick, so that the timer goes on ticking in a dialog the answer opens.
+        host.BeginInvoke(New MethodInvoker(Sub()
+                                               If Dialogs.Count > 0 Then
+                                                   Dialogs.Dequeue()(dialog)
+                                               Else
+                                                   unexpected = dialog.Text
+                                                   dialog.Close()
+                                               End If
+                                               answering.Remove(dialog)
+                                           End Sub))
     End Sub
 
     ''' <summary>Makes Mods/name anew with a script, a material and a CSV that lists the script.</summary>
