@@ -226,7 +226,7 @@ Module mod_builder
     End Sub
 
     Sub build_mod()
-        Dim run_after_build As Boolean = frmMODBuilder.build_then_run_game.Enabled
+        Dim run_after_build As Boolean = frmMODBuilder.build_then_run_game.Checked
         If run_after_build Then
             If Not try_to_kill_game() Then Exit Sub
 

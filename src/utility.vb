@@ -205,6 +205,9 @@ Module utility
 
 
     Public Function runProcess_NoFileCheck(ByVal strFilename As String, ByVal strWorkingDirectory As String, Optional ByVal strArguments As String = "", Optional ByVal redirectToConsole As Boolean = False, Optional ByVal processPriority As String = "BelowNormal", Optional ByVal detach As Boolean = False, Optional ByVal processDescription As String = "") As Boolean
+        ' The child starts in the folder with the platform's separators (Mono's file mapping does
+        ' not reach it).
+        strWorkingDirectory = strWorkingDirectory.Replace("\", IO.Path.DirectorySeparatorChar)
         ' Detached runs skip the running guard, redirection and waiting, and return as soon as the
         ' process starts.
         If detach = True Then
@@ -329,6 +332,8 @@ Module utility
     ''' Both reads are started before the wait loop, so output is shown while the process runs.
     ''' </summary>
     Public Sub ProcessFn()
+        ' Counted from the start, so output of a tool that has already ended is still read.
+        lastOutputDateTime = DateTime.Now
         Call sr.stream.BaseStream.BeginRead(sr.bytes, 0, 1024, New AsyncCallback(AddressOf CBstream), sr)
         Call err.stream.BaseStream.BeginRead(err.bytes, 0, 1024, New AsyncCallback(AddressOf CBstream), err)
         Dim m_test As Integer = 0
@@ -358,8 +363,7 @@ Module utility
             MsgBox("runProcess--" + ex.ToString())
             Return
         End Try
-        ' Keeps draining output until 2 seconds pass with no new chunk. If output stopped earlier
-        ' than that, this does not wait.
+        ' Keeps draining output until 2 seconds pass with no new chunk.
         While DateTime.Now.Subtract(lastOutputDateTime).TotalSeconds <= 2
             Thread.Sleep(1)
             Application.DoEvents()
@@ -504,6 +508,7 @@ Module utility
 
                 'get started modifying the console (visually)
                 console.SelectionColor = color
+                Dim appendedFrom As Integer = console.TextLength
 
                 If console.InvokeRequired Then 'this is a neat trick to allow a singular utility function to work accross threads
                     frmMODBuilder.Invoke(New TextAppHandler(AddressOf AppText), New Object() {console, inText})
@@ -512,6 +517,10 @@ Module utility
                         AppText(console, inText)
                     End If
                 End If
+                ' Mono colours only selected text, so the appended text is selected and coloured.
+                console.Select(appendedFrom, console.TextLength - appendedFrom)
+                console.SelectionColor = color
+                console.Select(console.TextLength, 0)
             End SyncLock
         Catch ex As Exception
         End Try
@@ -554,7 +563,8 @@ Module utility
 
                     console.SelectionStart = console.TextLength
                     console.SelectionLength = 0
-                    console.SelectedText = strAdd
+                    ' A lone CR breaks the line on Windows only; LF does on every platform.
+                    console.SelectedText = strAdd.Replace(vbCr, vbLf)
                 End If
             End SyncLock
         Catch ex As Exception
@@ -615,7 +625,8 @@ Module utility
     End Sub
 
     Public Sub clear_console()
-        frmMODBuilder.console.Clear()
+        ' Logs what is not logged yet, then clears, so the log offset starts again at 0.
+        FlushConsole(frmMODBuilder.console)
     End Sub
 
     'Sets a msg in the first panel of the status bar of the gui (for general progress updates)

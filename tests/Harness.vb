@@ -1,6 +1,3 @@
-Imports System.Runtime.ExceptionServices
-Imports System.Threading
-
 ''' <summary>
 ''' Runs the program on one UI thread, started as the program starts (fakeform's Load), in the
 ''' stand-in game folder whose bin folder holds the tests; answers the dialogs it opens.
@@ -81,6 +78,44 @@ Public Module Harness
         Dim panel = frmMODBuilder.run_game_options_groupbox.Controls.Cast(Of Control)().First(Function(p) p.Controls(1).Text.StartsWith(name & " ("))
         Return CType(panel.Controls(0), ComboBox)
     End Function
+
+    ''' <summary>The stand-in game's processes that are running, with their command lines.</summary>
+    Public Function Games() As Dictionary(Of Integer, String)
+        Dim found As New Dictionary(Of Integer, String)
+        For Each pid In Directory.GetDirectories("/proc").Select(Function(d) Path.GetFileName(d)).Where(Function(d) d.All(AddressOf Char.IsDigit))
+            Try
+                Dim args = File.ReadAllText("/proc/" & pid & "/cmdline").Split(ChrW(0))
+                If Path.GetFileName(args(0)).StartsWith("iw3") AndAlso Not File.ReadAllText("/proc/" & pid & "/stat").Contains(") Z") Then
+                    found(CInt(pid)) = String.Join(" ", args).Trim()
+                End If
+            Catch ex As IOException
+            End Try
+        Next
+        Return found
+    End Function
+
+    ' The games the tests started, kept so that Mono reaps them when they end.
+    Private ReadOnly startedGames As New List(Of Process)
+
+    ''' <summary>Starts the stand-in game as if it had been left running.</summary>
+    Public Function StartGame() As Integer
+        startedGames.Add(Process.Start(New ProcessStartInfo(Path.Combine(Game, "iw3mp.exe")) With {.UseShellExecute = False}))
+        Return startedGames.Last().Id
+    End Function
+
+    Public Sub StopGames()
+        For Each pid In Games().Keys
+            Try
+                Process.GetProcessById(pid).Kill()
+            Catch ex As Exception
+            End Try
+        Next
+        Dim waited = 0
+        While Games().Count > 0 AndAlso waited < 50
+            Thread.Sleep(100)
+            waited += 1
+        End While
+    End Sub
 
     Private Sub StartProgram()
         started = True

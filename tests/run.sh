@@ -4,12 +4,12 @@
 # Ends with the line "N passed, N failed".
 set -e
 cd "$(dirname "$0")/.."
-dotnet build tests -c Release -nologo -v q
+dotnet build tests -c Release -nologo -v q -clp:ErrorsOnly
 bash stubs/layout.sh tests/bin/game
 cd tests/bin/game/bin
 rm -f results.xml
 status=0
-MONO_IOMAP=all timeout 1200 xvfb-run -a mono xunit.console.exe MoDBuilder.Tests.dll \
+MONO_IOMAP=all timeout 600 xvfb-run -a mono xunit.console.exe MoDBuilder.Tests.dll \
   -parallel none -noappdomain -xml results.xml || status=$?
 passed=$(grep -o 'passed="[0-9]*"' results.xml 2>/dev/null | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' results.xml 2>/dev/null | head -1 | tr -dc 0-9)
