@@ -59,7 +59,8 @@ Module run_game
 
             lb = new_panel.Controls(1)
 
-            variable = lb.Text
+            ' The label reads "name (description)"; the variable is the name.
+            variable = lb.Text.Split(" ")(0)
             value = cb.Text
             ret = ret + " +set " + variable + " " + value
 

@@ -678,9 +678,14 @@ Module utility
     Public Function is_game_running() As Boolean
         Dim processList() As Process = Process.GetProcesses
         For i As Integer = 0 To processList.Length - 1
-            If is_game_exe(processList(i).ToString) Then
-                Return True
-            End If
+            ' Under Mono, naming a process that has ended since the list was taken throws; it is
+            ' not running.
+            Try
+                If is_game_exe(processList(i).ToString) Then
+                    Return True
+                End If
+            Catch ex As InvalidOperationException
+            End Try
         Next
         Return False
     End Function
