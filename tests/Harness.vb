@@ -100,7 +100,12 @@ Public Module Harness
     ''' <summary>Starts the stand-in game as if it had been left running.</summary>
     Public Function StartGame() As Integer
         startedGames.Add(Process.Start(New ProcessStartInfo(Path.Combine(Game, "iw3mp.exe")) With {.UseShellExecute = False}))
-        Return startedGames.Last().Id
+        Dim pid = startedGames.Last().Id
+        ' Until the new process has become the game, it is not seen as one.
+        While Not Games().ContainsKey(pid)
+            Thread.Sleep(10)
+        End While
+        Return pid
     End Function
 
     Public Sub StopGames()

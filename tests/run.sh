@@ -11,6 +11,7 @@ rm -f results.xml
 status=0
 MONO_IOMAP=all timeout 600 xvfb-run -a mono xunit.console.exe MoDBuilder.Tests.dll \
   -parallel none -noappdomain -xml results.xml || status=$?
+[ -f results.xml ] || status=1
 passed=$(grep -o 'passed="[0-9]*"' results.xml 2>/dev/null | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' results.xml 2>/dev/null | head -1 | tr -dc 0-9)
 echo "${passed:-0} passed, ${failed:-0} failed"
