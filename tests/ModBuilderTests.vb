@@ -13,8 +13,9 @@ Public Class ModBuilderTests
     Private Shared Sub Build(ByVal fastFile As Boolean, ByVal iwd As Boolean, ByVal verbose As Boolean, ByVal runGame As Boolean, Optional ByVal checkedFiles As String() = Nothing)
         With frmMODBuilder
             ChooseMod()
-            For i = 0 To .iwd_list.Items.Count - 1
-                .iwd_list.SetItemChecked(i, checkedFiles IsNot Nothing AndAlso checkedFiles.Contains(IwdFiles()(i)))
+            Dim files = IwdFiles().ToList()
+            For i = 0 To files.Count - 1
+                .iwd_list.SetItemChecked(i, checkedFiles IsNot Nothing AndAlso checkedFiles.Contains(files(i)))
             Next
             .build_ff_chkbox.Checked = fastFile
             .build_iwd_chkbox.Checked = iwd
