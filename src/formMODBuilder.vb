@@ -302,8 +302,9 @@ Public Class formMODBuilder
 
     Private Sub cc_new_csv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cc_new_csv.Click
         'launch new csv dialog and create
-        cc_new_csv_dialog.ShowDialog()
-        create_new_csv()
+        If cc_new_csv_dialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            create_new_csv()
+        End If
     End Sub
 
     ''' <summary>

@@ -103,7 +103,7 @@ Public Class CsvCreatorTests
     End Sub
 
     <Fact>
-    Public Sub NewCsvFillsTheTypesTemplateAndRefusesAnEmptyName()
+    Public Sub NewCsvFillsTheTypesTemplateRefusesAnEmptyNameAndCancelKeepsTheLoadedCsv()
         MakeMod("alpha")
         OnUi(Sub()
                  ChooseMod()
@@ -119,17 +119,22 @@ Public Class CsvCreatorTests
              End Sub)
         Assert.Equal("col_map_mp,maps/mp/arena.d3dbsp" & vbLf & "rawfile,maps/mp/arena.gsc" & vbLf, ReadFile("Mods/alpha/arena.csv").Replace(vbCrLf, vbLf))
 
+        ' Refused, then cancelled: the loaded CSV stays loaded and unwritten.
+        WriteFile("Mods/alpha/alpha.csv", "rawfile,maps/mp/alpha.gsc" & vbLf & "material,alpha_mtl" & vbLf)
         OnUi(Sub()
+                 Choose(frmMODBuilder.CC_csv_list, "alpha.csv")
                  Dialogs.Enqueue(Sub(f)
                                      CType(f, cc_new_csv_dialog).new_csv_name.Text = ""
                                      Click(f, "OK")
                                  End Sub)
                  Harness.Answer("OK")
                  Dialogs.Enqueue(Sub(f) Click(f, "Cancel"))
-                 Harness.Answer("No")
                  frmMODBuilder.cc_new_csv.PerformClick()
+                 Assert.Equal("alpha.csv", frmMODBuilder.CC_csv_list.Text)
+                 Assert.Equal({"rawfile,maps/mp/alpha.gsc", "material,alpha_mtl"}, Items(frmMODBuilder.CC_csv))
              End Sub)
-        Assert.Equal({"New CSV", "Warning!", "New CSV", "File Exists!"}, Shown.Skip(Shown.Count - 4))
+        Assert.Equal({"New CSV", "Warning!", "New CSV"}, Shown.Skip(Shown.Count - 3))
+        Assert.Equal("rawfile,maps/mp/alpha.gsc" & vbLf & "material,alpha_mtl" & vbLf, ReadFile("Mods/alpha/alpha.csv"))
     End Sub
 
     <Theory>
