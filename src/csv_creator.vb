@@ -351,9 +351,10 @@ Module csv_creator
             text_asset = orig_asset
 
             ' Example: asset "mymod\xmodel\guns\ak.x" with src_dir "xmodel" gives pos1 13 and pos2
-            ' 18. So ref is "guns\", and text_asset becomes "guns/ak.x".
+            ' 18. So ref is "guns\", and text_asset becomes "guns/ak.x". When src_dir is no folder
+            ' of the path, pos1 is 0 and no subfolders are kept.
             If use_asset_id Then
-                pos1 = pos1 + src_dir.Length
+                If pos1 > 0 Then pos1 = pos1 + src_dir.Length Else pos1 = pos2
                 ref = asset.Substring(pos1, (pos2) - (pos1))
 
                 text_asset = ref & text_asset

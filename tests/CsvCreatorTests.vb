@@ -148,4 +148,17 @@ Public Class CsvCreatorTests
         OnUi(Sub() Assert.Equal(line, cc_get_asset_type(file)))
     End Sub
 
+    <Fact>
+    Public Sub AKeepSubfoldersRuleWhoseSourceIsOnlyInTheFileNameKeepsNone()
+        OnUi(Sub()
+                 g_cc_csv_data.Insert(0, New cc_csv_data With {.src_dir = "xmodel", .type = "xmodel", .dest_dir = "*", .extension = ""})
+                 Try
+                     Assert.Equal("xmodel,guns/ak", cc_get_asset_type("raw\xmodel\guns\ak"))
+                     Assert.Equal("xmodel,xmodel_notes", cc_get_asset_type("raw\xmodel_notes"))
+                 Finally
+                     g_cc_csv_data.RemoveAt(0)
+                 End Try
+             End Sub)
+    End Sub
+
 End Class
