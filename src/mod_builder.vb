@@ -92,11 +92,11 @@ Module mod_builder
             If check_mod_file(f.Name) = False Then Continue For
 
             file_string = dir.FullName
-            location = InStr(file_string, frmMODBuilder.mod_dir_list.Text)
+            location = New System.IO.DirectoryInfo(g_mods_dir & "\" & frmMODBuilder.mod_dir_list.Text).FullName.Length - frmMODBuilder.mod_dir_list.Text.Length + 1
 
-            ' InStr is 1-based, so location plus the mod name's length is the 0-based index just
+            ' location is 1-based, so location plus the mod name's length is the 0-based index just
             ' past the backslash that follows the name. For "C:\mods\abc\images" and mod "abc",
-            ' InStr gives 9 and Substring(12) yields "images". For the mod root "C:\mods\abc", 12
+            ' location is 9 and Substring(12) yields "images". For the mod root "C:\mods\abc", 12
             ' exceeds the length 11, so files there get no prefix.
             If (location + frmMODBuilder.mod_dir_list.Text.Length) <= file_string.Length Then
                 file_string = file_string.Substring(location + frmMODBuilder.mod_dir_list.Text.Length) & "\"
@@ -430,18 +430,18 @@ Module mod_builder
 
         consolePrint("")
         consolePrint("")
-        commands = "-language english -compress -cleanup " & ff_name
+        commands = "-language english -compress -cleanup """ & ff_name & """"
 
         If frmMODBuilder.build_verbose_chkbox.Checked Then commands = commands & " -verbose"
 
         ' The copy below reads zone\english\<name>.ff, so the linker must have finished writing
-        ' that file by then.
-        runProcess("linker_pc.exe", g_working_dir, commands, True, "Normal", False, "Building """ & ff_name & """ Fast File")
-
-        consolePrint("")
-        consolePrint("^5Copying " & ff_name & " Fast File to Mod Dir")
-        ' The result is always saved as mod.ff in the mod folder, whatever the CSV is called.
-        My.Computer.FileSystem.CopyFile(g_mods_dir & "\..\zone\english\" & ff_name & ".ff", src & "\mod.ff", True)
+        ' that file by then. A failed link writes none, and the raw folder is still restored.
+        If runProcess("linker_pc.exe", g_working_dir, commands, True, "Normal", False, "Building """ & ff_name & """ Fast File") Then
+            consolePrint("")
+            consolePrint("^5Copying " & ff_name & " Fast File to Mod Dir")
+            ' The result is always saved as mod.ff in the mod folder, whatever the CSV is called.
+            My.Computer.FileSystem.CopyFile(g_mods_dir & "\..\zone\english\" & ff_name & ".ff", src & "\mod.ff", True)
+        End If
 
         consolePrint("")
         consolePrint("^5Restoring the Raw Directory...")
@@ -508,7 +508,7 @@ Module mod_builder
         ' already exists. If it cannot be removed, 7za is not run. The relative paths and
         ' @7za_filelist.txt resolve against file_dir, which is the working directory.
         If delete_file(file_dir & "\" & iwd) Then
-            command = "a -r -tzip " & iwd & " @7za_filelist.txt"
+            command = "a -r -tzip """ & iwd & """ @7za_filelist.txt"
             runProcess(exe, file_dir, command, True, "Normal", False, "Running 7za...")
         End If
 

@@ -302,12 +302,16 @@ Module utility
             savedTime = DateTime.Now
 
             Call ProcessFn()
+            ' A failed run has set cancelled; it is held back while the time is printed, which
+            ' AppText would otherwise drop.
+            Dim failed As Boolean = cancelled
+            cancelled = False
 
-            ' The Integer conversion rounds the seconds. Only more than 60 seconds counts as a
-            ' minute: 125 s prints "2 minutes 5 seconds" and 60 s prints "60 seconds".
+            ' The Integer conversion rounds the seconds: 125 s prints "2 minutes 5 seconds" and
+            ' 120 s prints "2 minutes 0 seconds".
             Dim totalSecondsElapsed As Integer = DateTime.Now.Subtract(savedTime).TotalSeconds
             Dim minutesPassed As Integer = 0
-            While totalSecondsElapsed > 60
+            While totalSecondsElapsed >= 60
                 totalSecondsElapsed -= 60
                 minutesPassed += 1
             End While
@@ -316,6 +320,7 @@ Module utility
             Else
                 consolePrint("^5 Time Spent Processing:" & totalSecondsElapsed & " seconds." & vbCr)
             End If
+            cancelled = failed
         End If
         running = False
         haveError = False
@@ -371,12 +376,12 @@ Module utility
         Try
             ' Closing the streams ends the pending reads in CBstream.
             sr.stream.Close() : err.stream.Close()
-            ' A non-zero exit code sets cancelled, so runProcess reports it as False, just like a
-            ' user cancel.
+            ' A non-zero exit code sets cancelled, after the message is printed, so runProcess
+            ' reports it as False, just like a user cancel.
             If p.ExitCode <> 0 Then
                 Application.DoEvents()
-                cancelled = True
                 consolePrint("^3Exiting " & psI.FileName & " " & psI.Arguments & " due to error or cancellation" & vbCr)
+                cancelled = True
             Else
                 consolePrint("^2Done with " & psI.FileName & " " & psI.Arguments & vbCr)
             End If

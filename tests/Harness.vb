@@ -124,7 +124,7 @@ Public Module Harness
 
     Private Sub StartProgram()
         started = True
-        ' A fresh game folder: two mods and raw, no saved settings.
+        ' A fresh game folder: three mods, one named with a space, and raw, no saved settings.
         For Each d In {"Mods", "raw", "zone_source", "zone"}
             If Directory.Exists(Path.Combine(Game, d)) Then Directory.Delete(Path.Combine(Game, d), True)
         Next
@@ -133,6 +133,7 @@ Public Module Harness
         Next
         MakeMod("alpha")
         MakeMod("beta")
+        MakeMod("my mod")
         WriteFile("raw/maps/mp/_load.gsc", "raw load")
         Directory.CreateDirectory(Path.Combine(Game, "zone_source"))
         Directory.CreateDirectory(Path.Combine(Game, "zone/english"))

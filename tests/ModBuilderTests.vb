@@ -1,18 +1,18 @@
 Public Class ModBuilderTests
 
-    Private Shared Sub ChooseMod()
+    Private Shared Sub ChooseMod(Optional ByVal name As String = "alpha")
         frmMODBuilder.main_tab.SelectedTab = frmMODBuilder.mod_builder_tab
-        Choose(frmMODBuilder.mod_dir_list, "alpha")
+        Choose(frmMODBuilder.mod_dir_list, name)
     End Sub
 
     Private Shared Function IwdFiles() As IEnumerable(Of String)
         Return frmMODBuilder.iwd_list.Items.Cast(Of String)().Select(Function(f) f.Replace("/", "\"))
     End Function
 
-    ''' <summary>Builds alpha with the given options, raw holding its own copy of alpha's script.</summary>
-    Private Shared Sub Build(ByVal fastFile As Boolean, ByVal iwd As Boolean, ByVal verbose As Boolean, ByVal runGame As Boolean, Optional ByVal checkedFiles As String() = Nothing)
+    ''' <summary>Builds the mod (alpha unless named) with the given options.</summary>
+    Private Shared Sub Build(ByVal fastFile As Boolean, ByVal iwd As Boolean, ByVal verbose As Boolean, ByVal runGame As Boolean, Optional ByVal checkedFiles As String() = Nothing, Optional ByVal modName As String = "alpha")
         With frmMODBuilder
-            ChooseMod()
+            ChooseMod(modName)
             Dim files = IwdFiles().ToList()
             For i = 0 To files.Count - 1
                 .iwd_list.SetItemChecked(i, checkedFiles IsNot Nothing AndAlso checkedFiles.Contains(files(i)))
@@ -109,20 +109,22 @@ Public Class ModBuilderTests
              End Sub)
     End Sub
 
-    <Fact>
-    Public Sub FastFileIsLinkedFromTheModAndRawIsRestored()
-        MakeMod("alpha")
-        WriteFile("raw/maps/mp/alpha.gsc", "raw's own")
-        OnUi(Sub() Build(True, False, False, False))
-        Dim ff = ReadFile("Mods/alpha/mod.ff")
-        Assert.Contains("file maps/mp/alpha.gsc", ff)
+    <Theory>
+    <InlineData("alpha")>
+    <InlineData("my mod")>
+    Public Sub FastFileIsLinkedFromTheModAndRawIsRestored(ByVal name As String)
+        MakeMod(name)
+        WriteFile("raw/maps/mp/" & name & ".gsc", "raw's own")
+        OnUi(Sub() Build(True, False, False, False, modName:=name))
+        Dim ff = ReadFile("Mods/" & name & "/mod.ff")
+        Assert.Contains("file maps/mp/" & name & ".gsc", ff)
         Assert.Contains("main() {}", ff)
-        Assert.Equal(ReadFile("Mods/alpha/alpha.csv"), ReadFile("zone_source/alpha.csv"))
-        Assert.Equal("raw's own", ReadFile("raw/maps/mp/alpha.gsc"))
+        Assert.Equal(ReadFile("Mods/" & name & "/" & name & ".csv"), ReadFile("zone_source/" & name & ".csv"))
+        Assert.Equal("raw's own", ReadFile("raw/maps/mp/" & name & ".gsc"))
         Assert.Empty(Directory.GetFiles(Path.Combine(Game, "raw/__TEMP"), "*", SearchOption.AllDirectories))
         OnUi(Sub()
                  Dim text = frmMODBuilder.console.Text
-                 Assert.Contains("Linked maps/mp/alpha.gsc", text)
+                 Assert.Contains("Linked maps/mp/" & name & ".gsc", text)
                  Assert.Contains("Build FastFile Process is Complete", text)
                  Assert.DoesNotContain("Restored", text)
                  Assert.DoesNotContain("-verbose", text)
@@ -136,20 +138,37 @@ Public Class ModBuilderTests
         OnUi(Sub()
                  Build(True, False, True, False)
                  Dim text = frmMODBuilder.console.Text
-                 Assert.Contains("-cleanup alpha -verbose", text)
+                 Assert.Contains("-cleanup ""alpha"" -verbose", text)
                  Assert.Contains("maps/mp/alpha.gsc...", text)
                  Assert.Contains("maps/mp/alpha.gsc... Deleted", text)
              End Sub)
     End Sub
 
     <Fact>
-    Public Sub IwdIsZippedFromTheCheckedFiles()
+    Public Sub FailedLinkCopiesNoFastFileAndRestoresRaw()
         MakeMod("alpha")
-        OnUi(Sub() Build(False, True, False, False, {"maps\mp\alpha.gsc", "materials\alpha_mtl"}))
-        Using zip = IO.Compression.ZipFile.OpenRead(Path.Combine(Game, "Mods/alpha/alpha.iwd"))
-            Assert.Equal({"maps/mp/alpha.gsc", "materials/alpha_mtl"}, zip.Entries.Select(Function(e) e.FullName).OrderBy(Function(n) n))
+        WriteFile("Mods/alpha/alpha.csv", "rawfile,maps/mp/alpha.gsc" & vbLf & "rawfile,maps/mp/missing.gsc" & vbLf)
+        WriteFile("raw/maps/mp/alpha.gsc", "raw's own")
+        OnUi(Sub()
+                 Build(True, False, False, False)
+                 Dim text = frmMODBuilder.console.Text
+                 Assert.Contains("ERROR: missing raw file maps/mp/missing.gsc", text)
+                 Assert.DoesNotContain("Fast File to Mod Dir", text)
+             End Sub)
+        Assert.False(File.Exists(Path.Combine(Game, "Mods/alpha/mod.ff")))
+        Assert.Equal("raw's own", ReadFile("raw/maps/mp/alpha.gsc"))
+    End Sub
+
+    <Theory>
+    <InlineData("alpha")>
+    <InlineData("my mod")>
+    Public Sub IwdIsZippedFromTheCheckedFiles(ByVal name As String)
+        MakeMod(name)
+        OnUi(Sub() Build(False, True, False, False, {"maps\mp\" & name & ".gsc", "materials\" & name & "_mtl"}, name))
+        Using zip = IO.Compression.ZipFile.OpenRead(Path.Combine(Game, "Mods/" & name & "/" & name & ".iwd"))
+            Assert.Equal({"maps/mp/" & name & ".gsc", "materials/" & name & "_mtl"}, zip.Entries.Select(Function(e) e.FullName).OrderBy(Function(n) n))
         End Using
-        Assert.False(File.Exists(Path.Combine(Game, "Mods/alpha/7za_filelist.txt")))
+        Assert.False(File.Exists(Path.Combine(Game, "Mods/" & name & "/7za_filelist.txt")))
         Assert.Contains("Everything is Ok", File.ReadAllText(Path.Combine(Bin, "modbuild.log")))
     End Sub
 
@@ -179,6 +198,8 @@ Public Class ModBuilderTests
                  Dim text = frmMODBuilder.console.Text
                  Assert.Contains("ERROR: cannot open ../zone_source/nosuchzone.csv", text)
                  Assert.Contains("could not find the specified file 'nosuchtool.exe'", text)
+                 Assert.Contains("nosuchzone due to error or cancellation", text)
+                 Assert.Contains("Time Spent Processing", text)
                  frmMODBuilder.console.Select(text.IndexOf("ERROR: cannot"), 5)
                  Assert.Equal(g_FontColor1.ToArgb(), frmMODBuilder.console.SelectionColor.ToArgb())
              End Sub)

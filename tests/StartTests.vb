@@ -6,7 +6,7 @@ Public Class StartTests
                  Assert.True(frmMODBuilder.Visible)
                  Assert.Equal(g_version, frmMODBuilder.Label1.Text)
                  For Each list In {frmMODBuilder.mod_dir_list, frmMODBuilder.CC_mod_dir_list, frmMODBuilder.run_game_mod_list}
-                     Assert.Equal({"alpha", "beta"}, list.Items.Cast(Of String)().OrderBy(Function(m) m))
+                     Assert.Equal({"alpha", "beta", "my mod"}, list.Items.Cast(Of String)().OrderBy(Function(m) m))
                  Next
              End Sub)
     End Sub
