@@ -7,7 +7,7 @@ Public Class fakeform
         Me.WindowState = FormWindowState.Minimized
         Me.ShowInTaskbar = False
         Me.Enabled = False
-        Me.Opacity = 1
+        Me.Opacity = 0
         Me.Visible = False
     End Sub
 

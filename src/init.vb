@@ -36,7 +36,7 @@ Module init
     Public g_csv_saved_color As Color = Color.FromArgb(255, 255, 255)
     Public g_csv_changed_color As Color = Color.FromArgb(255, 255, 166)
 
-    Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Long)
+    Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
     Public Structure cc_csv_data
         Dim src_dir As String
         Dim type As String
