@@ -7,4 +7,4 @@ dotnet build src -c Release -o build/game/bin
 bash stubs/layout.sh build/game
 cd build/game/bin
 export MONO_IOMAP=all
-if [ -n "$DISPLAY" ]; then exec mono MoDBuilder.exe; else exec xvfb-run -a mono MoDBuilder.exe; fi
+if [ -n "$DISPLAY" ]; then exec mono MoDBuilder.exe; else exec xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" mono MoDBuilder.exe; fi

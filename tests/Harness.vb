@@ -79,14 +79,15 @@ Public Module Harness
         Return CType(panel.Controls(0), ComboBox)
     End Function
 
-    ''' <summary>The stand-in game's processes that are running, with their command lines.</summary>
-    Public Function Games() As Dictionary(Of Integer, String)
+    ''' <summary>The stand-in game's processes that are running, with their command lines; with
+    ''' ended, also those killed but not yet reaped, which the program still lists as games.</summary>
+    Public Function Games(Optional ByVal ended As Boolean = False) As Dictionary(Of Integer, String)
         Dim found As New Dictionary(Of Integer, String)
         For Each pid In Directory.GetDirectories("/proc").Select(Function(d) Path.GetFileName(d)).Where(Function(d) d.All(AddressOf Char.IsDigit))
             Try
-                Dim args = File.ReadAllText("/proc/" & pid & "/cmdline").Split(ChrW(0))
-                If Path.GetFileName(args(0)).StartsWith("iw3") AndAlso Not File.ReadAllText("/proc/" & pid & "/stat").Contains(") Z") Then
-                    found(CInt(pid)) = String.Join(" ", args).Trim()
+                Dim stat = File.ReadAllText("/proc/" & pid & "/stat")
+                If stat.Contains("(iw3") AndAlso (ended OrElse Not stat.Contains(") Z")) Then
+                    found(CInt(pid)) = String.Join(" ", File.ReadAllText("/proc/" & pid & "/cmdline").Split(ChrW(0))).Trim()
                 End If
             Catch ex As IOException
             End Try
@@ -116,7 +117,7 @@ Public Module Harness
             End Try
         Next
         Dim waited = 0
-        While Games().Count > 0 AndAlso waited < 50
+        While Games(True).Count > 0 AndAlso waited < 50
             Thread.Sleep(100)
             waited += 1
         End While
