@@ -58,9 +58,7 @@ Module csv_creator
         Dim a As Integer
         Dim raw_files As New ArrayList
         Dim mod_files As New ArrayList
-        Dim mod_raw_files As New ArrayList
         Dim ignore_dirs As New ArrayList
-        Dim final_files As New ArrayList
         Dim ffname As String
         Dim pos As Integer
 
@@ -396,19 +394,11 @@ Module csv_creator
         Dim retval = -1
         Dim test As String
         Dim a As Integer
-        Dim src_dir, type, dest_dir, extension As String
+        Dim src_dir As String
 
 
         For a = 0 To g_cc_csv_data.Count - 1
-            src_dir = ""
-            type = ""
-            dest_dir = ""
-            extension = ""
-
             src_dir = g_cc_csv_data(a).src_dir
-            type = g_cc_csv_data(a).type
-            dest_dir = g_cc_csv_data(a).dest_dir
-            extension = g_cc_csv_data(a).extension
 
             If InStr(src_dir, "*.") Then
                 test = src_dir.Replace("*.", ".")

@@ -75,8 +75,6 @@ Module mod_builder
             Exit Sub
         End Try
 
-        Dim mod_files() As System.IO.FileInfo = dir.GetFiles()
-
         If inner_dirs.Length > 0 Then
             For Each d In inner_dirs
                 update_iwd_list_internal(d)
@@ -310,7 +308,7 @@ Module mod_builder
         Return False
     End Function
 
-    Function csv_parse_sound_line(ByVal line As String) As Boolean
+    Function csv_parse_sound_line(ByVal line As String) As String
         Return line
     End Function
 
@@ -325,7 +323,6 @@ Module mod_builder
         Dim files As ArrayList
 
         Dim pos As Integer
-        Dim fullfile_name As String
 
         Dim commands As String
 
@@ -333,7 +330,6 @@ Module mod_builder
 
         Dim csv_file As String = g_mods_dir & "\" & frmMODBuilder.mod_dir_list.Text & "\" & g_ff_csv_file
         Dim location As Integer
-        Dim csv_fullfile_name As String
 
         location = InStr(g_ff_csv_file, ".")
         ' The fast file is named after the CSV without its extension, so "mod.csv" gives "mod". A
@@ -445,7 +441,6 @@ Module mod_builder
 
         consolePrint("")
         consolePrint("^5Restoring the Raw Directory...")
-        Dim file_dirs = New Object
         ' The copied mod files must be deleted from raw before the originals are moved back,
         ' because MoveFile does not overwrite an existing file.
         For x As Integer = 0 To csv_list.Count - 1
@@ -459,9 +454,8 @@ Module mod_builder
 
         consolePrint("")
         files = get_files(raw_temp, Nothing)
-        Dim new_file As String
         Dim new_fileloc As String
-        Dim loc As String
+        Dim loc As Integer
 
         For Each f As String In files
             ' InStr gives the 1-based start of "__TEMP". Adding its 6 characters lands just past
@@ -479,7 +473,6 @@ Module mod_builder
     End Sub
 
     Sub build_iwdzip()
-        Dim file_string As String
         Dim i As Integer
         consolePrint("")
         consolePrint("^5Building IWD")

@@ -447,7 +447,6 @@ next_run_option:
       Exit Sub
     End If
 
-    Dim key As String = line.Substring(0, pos - 1)
     Dim value As String = line.Substring(pos)
 
     the_array.Add(value)

@@ -29,8 +29,6 @@ Module utility
     Public p As New Process
     Public psI As New ProcessStartInfo(System.Environment.GetEnvironmentVariable("ComSpec"))
     Public cancelled As Boolean = False
-    Private consoleTextLength As Integer = 0
-    Private processID As Long
     Public haveError As Boolean = False
     Public sw As StreamWriter
     Public stopDelay As Integer = 0
@@ -272,7 +270,6 @@ Module utility
         p.Start()
         running = True
         Try
-            processID = p.Id
             If processPriority = "Realtime" Then
                 p.PriorityClass = ProcessPriorityClass.RealTime
             ElseIf processPriority = "High" Then
@@ -399,8 +396,6 @@ Module utility
         If Dir(strFileName) = "" Then Return False
         Return True
     End Function
-
-    Public cancelledTest As Boolean = False
 
     Public Sub consolePrint(ByVal strText As String)
         ' The leading CR starts a new line and resets the colour to default for each message.
