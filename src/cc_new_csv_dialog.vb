@@ -3,7 +3,7 @@ Public Class cc_new_csv_dialog
 #Region "Events"
 
     '---------------------------------------------------------------------------------------------
-    Private Sub MainForm_Load( _
+    Private Sub cc_new_csv_dialog_Load( _
      ByVal sender As System.Object, _
      ByVal e As System.EventArgs) _
      Handles MyBase.Load

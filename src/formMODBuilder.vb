@@ -352,7 +352,7 @@ Public Class formMODBuilder
         update_run_game_parameters()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles run_game_custom_params.TextChanged
+    Private Sub run_game_custom_params_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles run_game_custom_params.TextChanged
         'update game parameters
         update_run_game_parameters()
     End Sub
