@@ -82,7 +82,7 @@ Module mod_builder
         End If
 
         Dim file_string As String
-        Dim location As Integer
+        Dim location As Integer = New System.IO.DirectoryInfo(g_mods_dir & "\" & frmMODBuilder.mod_dir_list.Text).FullName.Length - frmMODBuilder.mod_dir_list.Text.Length + 1
 
         Dim mod_dir_files() As System.IO.FileInfo = dir.GetFiles()
 
@@ -90,7 +90,6 @@ Module mod_builder
             If check_mod_file(f.Name) = False Then Continue For
 
             file_string = dir.FullName
-            location = New System.IO.DirectoryInfo(g_mods_dir & "\" & frmMODBuilder.mod_dir_list.Text).FullName.Length - frmMODBuilder.mod_dir_list.Text.Length + 1
 
             ' location is 1-based, so location plus the mod name's length is the 0-based index just
             ' past the backslash that follows the name. For "C:\mods\abc\images" and mod "abc",
