@@ -94,6 +94,10 @@ Module utility
             If asy.stream.BaseStream Is Nothing Then
                 Return
             End If
+            ' A read of 0 bytes is the end of the tool's output, and it ends the chain: a read
+            ' re-armed there returns at once, again and again, until ProcessFn closes the stream
+            ' under it.
+            If bytesRead = 0 Then Return
             ' Re-arming keeps one read pending per stream. When ProcessFn closes the stream, the
             ' pending read ends in ObjectDisposedException, which is caught silently and ends the
             ' chain.
